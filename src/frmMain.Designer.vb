@@ -281,6 +281,7 @@ Partial Class frmMain
 		Me.Location = New System.Drawing.Point(4, 42)
 		Me.MaximizeBox = False
 		Me.Name = "frmMain"
+		Me.ShowInTaskbar = False
 		Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
 		Me.Text = "Magtek ImageSafe Interface"
 		Me.frameStatus.ResumeLayout(False)

@@ -195,7 +195,7 @@ Friend Class frmMain
         InfoLen = 2 ^ 10
         InfoString = New String(CChar(vbNullChar), InfoLen)
 
-        ' The name stays Nothing until a device has been enumerated.
+        ' The name stays empty until a device has been enumerated.
         If ExcellaDeviceName Is Nothing Then
             Exit Sub
         End If
@@ -1826,6 +1826,8 @@ Friend Class frmMain
 
     Private Sub frmMain_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         clsGlobal.g_blnIsBusy = False
+        ' Application.Restart closes the forms before it starts the new process, so it is not ended here.
+        If e.CloseReason = CloseReason.ApplicationExitCall Then Exit Sub
 
         ' Kill ends the process here, so closing the window always exits the program.
         Process.GetCurrentProcess.Kill()

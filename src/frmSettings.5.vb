@@ -575,6 +575,63 @@ Partial Public Class frmSettings
     End Sub
 
     ''' <summary>
+    ''' Lists the predefined MSR formats as GetPredefinedFormats lists the cheque formats: entry 0,
+    ''' "Use my custom design", stands for "MSR Format.imagesafe", and the format in use is selected.
+    ''' </summary>
+    Private Sub GetPredefinedMSRFormats()
+        Try
+            cboPredefinedMSRFormats.Items.Clear()
+            cboPredefinedMSRFormats.Items.Add("Use my custom design")
+
+            For Each oFileInfo As FileInfo In New DirectoryInfo(g_strPredefinedMSRFormatPath).GetFiles()
+                If Not oFileInfo.Name.Equals("MSR Format.imagesafe") And Not oFileInfo.Name.Equals(Path.GetFileName(g_strMSRFormatFilePathInUse)) Then
+                    cboPredefinedMSRFormats.Items.Add(oFileInfo.Name.Replace(".imagesafe", ""))
+                End If
+            Next
+            If g_strMSRFormatFilePath.Equals(g_strPredefinedMSRFormatPath & "\MSR Format.imagesafe") Then
+                cboPredefinedMSRFormats.SelectedIndex = 0
+            Else
+                cboPredefinedMSRFormats.Text = Path.GetFileName(g_strMSRFormatFilePath).Replace(".imagesafe", "")
+            End If
+
+        Catch ex As Exception
+            WriteToLogFile("GetPredefinedMSRFormats", ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the eleven card-reader options of g_objMSR in the check boxes.
+    ''' </summary>
+    Private Sub InitializeForm()
+        If g_objMSR Is Nothing Then
+            ClearForm()
+            Exit Sub
+        End If
+        Me.chkTrack1.Checked = g_objMSR.IsTrack1
+        Me.chkTrack2.Checked = g_objMSR.IsTrack2
+        Me.chkTrack3.Checked = g_objMSR.IsTrack3
+        Me.chkReadCardOnly.Checked = g_objMSR.IsReadCardNumOnly
+        Me.chkCR.Checked = g_objMSR.IsAddCR
+        Me.chkRemoveBin.Checked = g_objMSR.IsRemoveBIN
+        Me.chkRemoveLeadingSen.Checked = g_objMSR.IsRemoveLeadSen
+        Me.chkRemoveEndSen.Checked = g_objMSR.IsRemoveEndSen
+        Me.chkSTX.Checked = g_objMSR.IsAddSTX
+        Me.chkETX.Checked = g_objMSR.IsAddETX
+        Me.chkMsgSingle.Checked = g_objMSR.IsMsgSingle
+    End Sub
+
+    ''' <summary>
+    ''' Saves the card-reader settings and reports the outcome in lblResult, as SaveCheckSettings does.
+    ''' </summary>
+    Private Sub SaveMSRSettings()
+        If SaveMSRFormatToObject() And SaveMSRFormatFilePathInUse() And SaveMSRFormatToFile() Then
+            lblResult.Text = "Saved successfully"
+        Else
+            lblResult.Text = "Error. Saved failed"
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Resets all eleven card-reader options to unchecked.
     ''' </summary>
     Private Sub ClearForm()
