@@ -1,4 +1,4 @@
-Imports System.Collections.Generic
+
 Imports System.Collections.ObjectModel
 Imports System.Reflection
 Imports Microsoft.VisualBasic.ApplicationServices
