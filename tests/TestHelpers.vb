@@ -51,6 +51,7 @@ Friend Module TestHelpers
     ''' <summary>The main window loaded on the shipped files' copy, its USB watcher and timer stopped.</summary>
     Public Function LoadMainForm() As frmMain
         StartWithDataCopy()
+        ExcellaDeviceName = ""
         Dim frm As New frmMain
         frm.Show()
         frm.StopHandler()
@@ -123,10 +124,15 @@ Friend Module TestHelpers
         End Sub
     End Class
 
-    ''' <summary>An active window of the test's own that keeps every character typed into it.</summary>
+    ''' <summary>
+    ''' An active window of the test's own that keeps every character typed into it, read from its
+    ''' keys on a US layout: under Mono a key's character arrives after all the keys that are queued,
+    ''' and a character that no key types (STX, ETX, LF) comes as a key with no code, kept as "?".
+    ''' </summary>
     Public Class frmKeyCapture
         Inherits Form
         Public ReadOnly Typed As New Text.StringBuilder
+        Private m_blnShift As Boolean
 
         Public Sub New()
             Me.Text = "Key capture"
@@ -135,9 +141,34 @@ Friend Module TestHelpers
             Pump(200)
         End Sub
 
-        Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-            Typed.Append(e.KeyChar)
-            MyBase.OnKeyPress(e)
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            Dim intKey As Integer = e.KeyCode
+            Dim intOem As Integer = Array.IndexOf({186, 187, 188, 189, 190, 191, 192, 219, 220, 221, 222}, intKey)
+            Select Case e.KeyCode
+                Case Keys.ShiftKey : m_blnShift = True
+                Case Keys.None : Typed.Append("?")
+                Case Keys.Tab : Typed.Append(vbTab)
+                Case Keys.Enter : Typed.Append(vbCr)
+                Case Keys.Space : Typed.Append(" ")
+                Case Keys.D0 To Keys.D9 : Typed.Append(If(m_blnShift, ")!@#$%^&*("(intKey - 48), ChrW(intKey)))
+                Case Keys.A To Keys.Z : Typed.Append(If(m_blnShift, ChrW(intKey), ChrW(intKey + 32)))
+                Case Else : If intOem >= 0 Then Typed.Append(If(m_blnShift, ":+<_>?~{|}""", ";=,-./`[\]'")(intOem))
+            End Select
+            MyBase.OnKeyDown(e)
         End Sub
+
+        Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
+            If e.KeyCode = Keys.ShiftKey Then m_blnShift = False
+            MyBase.OnKeyUp(e)
+        End Sub
+
+        ' Tab is kept as typed, not taken to move the focus.
+        Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+            Return False
+        End Function
     End Class
+
+    Public Function PrivateField(ByVal obj As Object, ByVal strName As String) As Object
+        Return obj.GetType().GetField(strName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(obj)
+    End Function
 End Module
