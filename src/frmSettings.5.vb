@@ -491,6 +491,19 @@ Partial Public Class frmSettings
         End If
     End Sub
 
+    ''' <summary>
+    ''' In card-number-only mode the track choice, BIN and sentinel removal and single message do not
+    ''' apply: their controls are disabled, keeping their values.
+    ''' </summary>
+    Private Sub chkReadCardOnly_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkReadCardOnly.CheckedChanged
+        grpMSRFieldSelection.Enabled = Not chkReadCardOnly.Checked
+        chkRemoveBin.Enabled = Not chkReadCardOnly.Checked
+        chkRemoveLeadingSen.Enabled = Not chkReadCardOnly.Checked
+        chkRemoveEndSen.Enabled = Not chkReadCardOnly.Checked
+        chkMsgSingle.Enabled = Not chkReadCardOnly.Checked
+        lblResult.Text = ""
+    End Sub
+
     Private Function SaveMSRFormatToObject() As Boolean
         ' The arguments are positional and must follow the clsMSR constructor order, which differs
         ' from the order written to the file.

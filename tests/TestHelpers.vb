@@ -90,6 +90,7 @@ Friend Module TestHelpers
         Private WithEvents m_tmrWatch As New Timer With {.Interval = 100}
         Private ReadOnly m_objResult As DialogResult
         Public ReadOnly Texts As New List(Of String)
+        Public Dialog As Form
 
         Public Sub New(ByVal objResult As DialogResult)
             m_objResult = objResult
@@ -106,6 +107,7 @@ Friend Module TestHelpers
             For Each frm As Form In Application.OpenForms
                 If frm.Modal Then
                     m_tmrWatch.Stop()
+                    Dialog = frm
                     Texts.Add(frm.Text)
                     Dim objField As FieldInfo = frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
                     If objField IsNot Nothing Then Texts.Add(CStr(objField.GetValue(frm)))
