@@ -18,9 +18,16 @@ Public Class ProgramProcessTests
 
     <TearDown>
     Public Sub TearDown()
-        For Each intId As Integer In ProgramIds()
+        Dim lstIds As List(Of Integer) = ProgramIds()
+        For Each intId As Integer In lstIds
             Process.GetProcessById(intId).Kill()
         Next
+        ' Under Mono, frmMain_Load fails on a process that ends while it reads the names of all of
+        ' them: the next test waits until the ended ones are gone.
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        While lstIds.Any(Function(intId) Directory.Exists("/proc/" & intId)) And Now < dtEnd
+            Threading.Thread.Sleep(100)
+        End While
     End Sub
 
     <Test>
