@@ -97,12 +97,6 @@ Friend Module TestHelpers
             m_tmrWatch.Start()
         End Sub
 
-        Public ReadOnly Property Shown As String
-            Get
-                Return String.Join("|", Texts)
-            End Get
-        End Property
-
         Private Sub m_tmrWatch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles m_tmrWatch.Tick
             For Each frm As Form In Application.OpenForms
                 If frm.Modal Then
