@@ -249,8 +249,11 @@ Public Class SettingsDialogTests
             frm.btnAscii.PerformClick()
             Dim lvwTable As ListView = CType(objAnswer.Dialog, frmAsciiStandard).lvwTable
             Assert.That(lvwTable.Items.Count, [Is].EqualTo(128))
-            For Each intCode As Integer In {2, 3, 9, 13, 32, 65, 127}
-                Assert.That(lvwTable.Items(intCode).SubItems(0).Text & " " & lvwTable.Items(intCode).SubItems(1).Text, [Is].EqualTo(intCode & " " & Choose(Array.IndexOf({2, 3, 9, 13, 32, 65, 127}, intCode) + 1, "STX", "ETX", "TAB", "CR", "SPACE", "A", "DEL")))
+            Dim arrCodes As Integer() = {2, 3, 9, 13, 32, 65, 127}
+            Dim arrNames As String() = {"STX", "ETX", "TAB", "CR", "SPACE", "A", "DEL"}
+            For i As Integer = 0 To arrCodes.Length - 1
+                Dim itm As ListViewItem = lvwTable.Items(arrCodes(i))
+                Assert.That(itm.SubItems(0).Text & " " & itm.SubItems(1).Text, [Is].EqualTo(arrCodes(i) & " " & arrNames(i)))
             Next
             objAnswer = New clsModalAnswer(DialogResult.OK)
             frm.btnExtendedAscii.PerformClick()
