@@ -45,7 +45,7 @@ Friend Class frmMain
 
             ' Other processes with the same name are ended, so only this instance drives the
             ' device and types keystrokes. The newest instance always wins.
-            For Each proc As Process In System.Diagnostics.Process.GetProcesses
+            For Each proc As Process In System.Diagnostics.Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName)
                 If proc.ProcessName = Process.GetCurrentProcess.ProcessName Then
                     If proc.Id <> Process.GetCurrentProcess.Id Then
                         proc.Kill()
@@ -299,8 +299,8 @@ Friend Class frmMain
                 If strDeviceName.ToLower.Contains("imagesafe001") Then
                     bDeviceOpened = False
                     bUsbInserted = False
-                    ExcellaDeviceName = ""
                     ExcellaFunctions.MTMICRCloseDevice(ExcellaDeviceName)
+                    ExcellaDeviceName = ""
                     m_blnEnableStatus = True
                     LogStatus("Device Disconnected")
                     m_blnEnableStatus = False
@@ -396,7 +396,7 @@ Friend Class frmMain
 
                 If Today.Date >= clsGlobal.g_dtExpiredDate Then
 
-                    ' In single-message mode, the demo text for this track gets no STX of its own.
+                    ' In single-message mode, this track gets no STX of its own.
                     If clsGlobal.g_objMSR.IsAddSTX And clsGlobal.g_objMSR.IsMsgSingle = False Then
                         SendKeys.Send(Chr(2))
                     End If
@@ -407,7 +407,7 @@ Friend Class frmMain
                     m_strTrack2 = m_strTrack2.Replace("{^}", "+6")
                     m_strTrack2 = m_strTrack2.Replace("{%}", "+5")
 
-                    If clsGlobal.g_objMSR.IsAddSTX Then
+                    If clsGlobal.g_objMSR.IsAddSTX And clsGlobal.g_objMSR.IsMsgSingle = False Then
                         SendKeys.Send(Chr(2))
                     End If
 
@@ -440,7 +440,7 @@ Friend Class frmMain
                     m_strTrack3 = m_strTrack3.Replace("{^}", "+6")
                     m_strTrack3 = m_strTrack3.Replace("{%}", "+5")
 
-                    If clsGlobal.g_objMSR.IsAddSTX Then
+                    If clsGlobal.g_objMSR.IsAddSTX And clsGlobal.g_objMSR.IsMsgSingle = False Then
                         SendKeys.Send(Chr(2))
                     End If
 
@@ -1474,15 +1474,14 @@ Friend Class frmMain
             strTrack2 = strTrack2.Replace(Chr(0), "")
             strTrack3 = strTrack3.Replace(Chr(0), "")
 
-            ' In card-number mode, the number is the track 1 text before its first space, with
-            ' only the digits kept.
+            ' In card-number mode, the number is the text before the first space of track 1, else
+            ' of track 2 or 3, with only the digits kept. With no space in any, it is empty.
             If clsGlobal.g_objMSR.IsReadCardNumOnly Then
 
+                m_strPanCardNum = ""
                 intIndex = strTrack1.IndexOf(" "c)
 
-                If intIndex > -1 Then
-
-                    If strTrack1.Length > intIndex Then
+                    If intIndex > -1 Then
                         strTrack1 = strTrack1.Substring(0, intIndex)
 
                         For Each Character As Char In strTrack1
@@ -1557,8 +1556,6 @@ Friend Class frmMain
                         End If
                     End If
 
-
-                End If
 
             Else
 
@@ -1722,8 +1719,8 @@ Friend Class frmMain
 
             End If
 
-            ' The processed tracks are stored in both modes. In card-number mode, track 1 holds
-            ' the digits-only card number.
+            ' The processed tracks are stored in both modes. In card-number mode, the track that
+            ' gave the card number holds it, digits only.
             m_strTrack1 = strTrack1
             m_strTrack2 = strTrack2
             m_strTrack3 = strTrack3

@@ -84,7 +84,7 @@ Partial Public Class frmSettings
             End If
 
         Catch ex As Exception
-            'do nothing
+            WriteToLogFile("GetPredefinedFormats", ex.Message)
         End Try
     End Sub
 

@@ -438,9 +438,12 @@ Partial Public Class frmSettings
         Dim strAfter As String = ""
         Dim strPrevText As String = ""
         Try
-            ' Nothing here checks grpFinalPreSuf, so removal always works on the selected field
-            ' format, never on the whole line alone.
             If Not ValidateDelimeterInput() Then
+                Exit Sub
+            End If
+            If grpFinalPreSuf.Visible Then
+                g_strFinalFormat = RemoveMarkerBeside(g_strFinalFormat, "Everything in the MICR line", radPrefixFinal.Checked, "<" & txtDelimeter.Text.Trim & ">")
+                txtOutput.Text = g_strFinalFormat
                 Exit Sub
             End If
 
@@ -451,17 +454,16 @@ Partial Public Class frmSettings
                     strAfter = g_strChequeNoFormat.Substring(intDeIndex + 8)
 
                     If radPrefixChqNo.Checked Then
-                        ' The search text is trimmed, but the removed length is the untrimmed box
-                        ' text plus 2 for the brackets. For example, "," removes the 3 characters
-                        ' "<,>".
+                        ' The removed length is the trimmed box text plus 2 for the brackets. For
+                        ' example, "," removes the 3 characters "<,>".
                         intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
                         intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strChequeNoFormat
@@ -484,12 +486,12 @@ Partial Public Class frmSettings
                     If radPrefixBSB.Checked Then
                         intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
                         intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strBSBFormat
@@ -511,12 +513,12 @@ Partial Public Class frmSettings
                     If radPrefixAccNo.Checked Then
                         intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
                         intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
                         If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Length + 2)
+                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strAccNoFormat

@@ -22,8 +22,8 @@ Public Class ProgramProcessTests
         For Each intId As Integer In lstIds
             Process.GetProcessById(intId).Kill()
         Next
-        ' Under Mono, frmMain_Load fails on a process that ends while it reads the names of all of
-        ' them: the next test waits until the ended ones are gone.
+        ' Under Mono, frmMain_Load fails on a process of its name that ends while it reads that
+        ' name: the next test waits until the ended ones are gone.
         Dim dtEnd As Date = Now.AddSeconds(20)
         While lstIds.Any(Function(intId) Directory.Exists("/proc/" & intId)) And Now < dtEnd
             Threading.Thread.Sleep(100)

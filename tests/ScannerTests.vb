@@ -141,9 +141,9 @@ Public Class ScannerTests
         g_objMSR.IsAddETX = True
         Assert.That(TypedByTick(frm, "k2.msr", strCard), [Is].EqualTo("?4111111111111111^DOE/JOHN   ^2512101?" & vbCr & "?4111111111111111=2512101?" & vbCr))
 
-        ' As one message, ETX and CR come once, after the last track.
+        ' As one message, STX comes once, before the first track, and ETX and CR once, after the last.
         g_objMSR.IsMsgSingle = True
-        Assert.That(TypedByTick(frm, "k3.msr", strCard), [Is].EqualTo("?4111111111111111^DOE/JOHN   ^2512101?4111111111111111=2512101?" & vbCr))
+        Assert.That(TypedByTick(frm, "k3.msr", strCard), [Is].EqualTo("?4111111111111111^DOE/JOHN   ^25121014111111111111111=2512101?" & vbCr))
 
         ' Without sentinel removal, BIN removal alone takes every B.
         g_objMSR.IsRemoveLeadSen = False
@@ -161,5 +161,8 @@ Public Class ScannerTests
         Assert.That(TypedByTick(frm, "k1.msr", strCard), [Is].EqualTo("?Card Number - Demo" & vbCr))
         g_dtExpiredDate = Today.AddDays(1)
         Assert.That(TypedByTick(frm, "k2.msr", strCard), [Is].EqualTo("?4111111111111111" & vbCr))
+        ' With no space in track 1 the number comes from track 2; with a space in no track it is empty.
+        Assert.That(TypedByTick(frm, "k3.msr", "%B5500^DOE?" & vbLf & ";5500 0055?" & vbLf & vbLf), [Is].EqualTo("?5500" & vbCr))
+        Assert.That(TypedByTick(frm, "k4.msr", "%B?" & vbLf & vbLf & vbLf), [Is].EqualTo("?" & vbCr))
     End Sub
 End Class

@@ -69,7 +69,7 @@ Public Class SettingsDialogTests
         StartWithDataCopy()
         Using frm As frmSettings = OpenSettings()
             frm.chkBSBEdit.Checked = True
-            frm.txtDelimeter.Text = "44"
+            frm.txtDelimeter.Text = " 44 "
             Dim arrAdd As Button() = {frm.btnAddTAB, frm.btnAddCR, frm.btnAddCRLF, frm.btnAddSpace, frm.btnAddSTX, frm.btnAddETX, frm.btnAddDelimeter}
             Dim arrRemove As Button() = {frm.btnRemoveTAB, frm.btnRemoveCR, frm.btnRemoveCRLF, frm.btnRemoveSpace, frm.btnRemoveSTX, frm.btnRemoveETX, frm.btnRemoveDelimeter}
             Dim arrMarkers As String() = {"<9>", "<13>", "<13,10>", "<32>", "<2>", "<3>", "<44>"}
@@ -109,6 +109,15 @@ Public Class SettingsDialogTests
                 arrRemove(i).PerformClick()
                 Assert.That(frm.txtOutput.Text, [Is].EqualTo("<Everything in the MICR line>"), arrMarkers(i))
             Next
+
+            ' A delimiter is removed from the whole line too, with no field to select.
+            frm.txtDelimeter.Text = "44"
+            frm.btnAddDelimeter.PerformClick()
+            Dim objAnswer As New clsModalAnswer(DialogResult.OK)
+            frm.btnRemoveDelimeter.PerformClick()
+            objAnswer.Stop()
+            Assert.That(objAnswer.Texts, [Is].Empty)
+            Assert.That(frm.txtOutput.Text, [Is].EqualTo("<Everything in the MICR line>"))
         End Using
     End Sub
 

@@ -112,6 +112,11 @@ Friend Module TestHelpers
             Next
         End Sub
 
+        ''' <summary>Stops watching when no dialog is to come.</summary>
+        Public Sub [Stop]()
+            m_tmrWatch.Stop()
+        End Sub
+
         Private Sub AddTexts(ByVal ctlParent As Control)
             For Each ctl As Control In ctlParent.Controls
                 If TypeOf ctl Is TextBox Then Texts.Add(ctl.Text)
