@@ -442,8 +442,7 @@ Partial Public Class frmSettings
                 Exit Sub
             End If
             If grpFinalPreSuf.Visible Then
-                g_strFinalFormat = RemoveMarkerBeside(g_strFinalFormat, "Everything in the MICR line", radPrefixFinal.Checked, "<" & txtDelimeter.Text.Trim & ">")
-                txtOutput.Text = g_strFinalFormat
+                RemoveMarker("<" & txtDelimeter.Text.Trim & ">")
                 Exit Sub
             End If
 
