@@ -1886,7 +1886,7 @@ Friend Class frmMain
 
     End Sub
 
-    Private Sub OpenExcellaMDXInterfaceToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles mitTrayOpenApp.Click
+    Private Sub mitTrayOpenApp_Click(sender As Object, e As System.EventArgs) Handles mitTrayOpenApp.Click
         Me.StartPosition = Windows.Forms.FormStartPosition.CenterScreen
         ' Setting Normal here likewise pauses reading through the resize handlers.
         Me.WindowState = FormWindowState.Normal

@@ -249,7 +249,7 @@ Partial Public Class frmSettings
         frmAsciiExtended.ShowDialog()
     End Sub
 
-    Private Sub chkCheqNo_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCheqNo.CheckedChanged
+    Private Sub chkCheqNo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCheqNo.CheckedChanged
         If chkCheqNo.Checked Then
             chkChequeNoEdit.Enabled = True
             ' Before loading has finished, the token is appended only if it was already found in
@@ -295,7 +295,7 @@ Partial Public Class frmSettings
         PopulateSeparatedFormats()
     End Sub
 
-    Private Sub chkBSB_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBSB.CheckedChanged
+    Private Sub chkBSB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkBSB.CheckedChanged
         If chkBSB.Checked Then
             chkBSBEdit.Enabled = True
             If m_intBSBIndexInFormatString <> -1 Or m_blnLoadFinished = True Then
@@ -330,7 +330,7 @@ Partial Public Class frmSettings
         PopulateSeparatedFormats()
     End Sub
 
-    Private Sub chkAccNo_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAccNo.CheckedChanged
+    Private Sub chkAccNo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAccNo.CheckedChanged
         If chkAccNo.Checked Then
             chkAccNoEdit.Enabled = True
             If m_intAccNoIndexInFormatString <> -1 Or m_blnLoadFinished = True Then
