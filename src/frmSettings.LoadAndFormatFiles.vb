@@ -178,7 +178,7 @@ Partial Public Class frmSettings
 
     Public Function SaveFormatToFile() As Boolean
         Dim blnResult As Boolean = True
-        Dim clsField As clsField
+        Dim objField As clsField
         Dim oSW As StreamWriter = Nothing
         Try
             ' Same delete-then-write order. A failure part way leaves a partial or missing file,
@@ -191,15 +191,15 @@ Partial Public Class frmSettings
             ' per field.
             oSW.WriteLine(g_strFinalFormat)
 
-            For Each clsField In g_strFieldsFormatArr
+            For Each objField In g_strFieldsFormatArr
                 ' This field order is the layout of each field line in the format file, and it has
                 ' sixteen comma-separated values. Booleans are written as True or False and
                 ' FormatsBetweenSplits goes last.
-                oSW.WriteLine(clsField.Name & "," & clsField.MaxLength.ToString & "," & clsField.IsFill.ToString & "," & clsField.FillLength.ToString & "," _
-                  & clsField.FillChar.ToString & "," & clsField.FillDirection.ToString & "," & clsField.IsRemoveDashes.ToString & "," _
-                  & clsField.IsRemoveSpaces.ToString & "," & clsField.IsRemoveLeadingZeros.ToString & "," & clsField.IsRemoveChars.ToString & "," _
-                  & clsField.IsReplace.ToString & "," & clsField.OldChar.ToString & "," & clsField.NewChar.ToString & "," & clsField.IsSplit.ToString & "," _
-                  & clsField.SplitDelimeter.ToString & "," & clsField.FormatsBetweenSplits)
+                oSW.WriteLine(objField.Name & "," & objField.MaxLength.ToString & "," & objField.IsFill.ToString & "," & objField.FillLength.ToString & "," _
+                  & objField.FillChar.ToString & "," & objField.FillDirection.ToString & "," & objField.IsRemoveDashes.ToString & "," _
+                  & objField.IsRemoveSpaces.ToString & "," & objField.IsRemoveLeadingZeros.ToString & "," & objField.IsRemoveChars.ToString & "," _
+                  & objField.IsReplace.ToString & "," & objField.OldChar.ToString & "," & objField.NewChar.ToString & "," & objField.IsSplit.ToString & "," _
+                  & objField.SplitDelimeter.ToString & "," & objField.FormatsBetweenSplits)
             Next
 
 
@@ -220,52 +220,52 @@ Partial Public Class frmSettings
 
     Private Function ShowFieldFormats(ByVal strFormatName As String) As Boolean
         Dim blnResult As Boolean = True
-        Dim clsField As clsField
+        Dim objField As clsField
         ' False is returned only when there are no fields. If no field matches the name, the
         ' result is True and the controls keep their previous values.
         If g_strFieldsFormatArr.Count > 0 Then
-            For Each clsField In g_strFieldsFormatArr
-                If clsField.Name = strFormatName Then
+            For Each objField In g_strFieldsFormatArr
+                If objField.Name = strFormatName Then
                     ' 999 stands for no maximum length and shows as a blank box, which is why the
                     ' max length check accepts a blank entry.
-                    If clsField.MaxLength <> 999 Then
-                        txtMaxLength.Text = clsField.MaxLength.ToString
+                    If objField.MaxLength <> 999 Then
+                        txtMaxLength.Text = objField.MaxLength.ToString
                     Else
                         txtMaxLength.Text = ""
                     End If
 
-                    If clsField.IsRemoveDashes = True Then
+                    If objField.IsRemoveDashes = True Then
                         chkRemoveDash.Checked = True
                     Else
                         chkRemoveDash.Checked = False
                     End If
-                    If clsField.IsRemoveSpaces = True Then
+                    If objField.IsRemoveSpaces = True Then
                         chkRemoveSpace.Checked = True
                     Else
                         chkRemoveSpace.Checked = False
                     End If
-                    If clsField.IsRemoveLeadingZeros = True Then
+                    If objField.IsRemoveLeadingZeros = True Then
                         chkRemoveLeadingZero.Checked = True
                     Else
                         chkRemoveLeadingZero.Checked = False
                     End If
-                    If clsField.IsRemoveChars = True Then
+                    If objField.IsRemoveChars = True Then
                         chkRemoveChar.Checked = True
                     Else
                         chkRemoveChar.Checked = False
                     End If
-                    If clsField.IsFill = True Then
+                    If objField.IsFill = True Then
                         chkFill.Checked = True
-                        txtFillLength.Text = clsField.FillLength.ToString
-                        txtFillChar.Text = clsField.FillChar.ToString
+                        txtFillLength.Text = objField.FillLength.ToString
+                        txtFillChar.Text = objField.FillChar.ToString
                         ' Fill direction codes are 0 for left, 1 for right and 2 for both. Any
                         ' other value leaves no direction selected, which the fill check then
                         ' rejects.
-                        If clsField.FillDirection = 0 Then
+                        If objField.FillDirection = 0 Then
                             radFillLeft.Checked = True
-                        ElseIf clsField.FillDirection = 1 Then
+                        ElseIf objField.FillDirection = 1 Then
                             radFillRight.Checked = True
-                        ElseIf clsField.FillDirection = 2 Then
+                        ElseIf objField.FillDirection = 2 Then
                             radFillBoth.Checked = True
                         Else
                             radFillLeft.Checked = False
@@ -281,20 +281,20 @@ Partial Public Class frmSettings
                         radFillBoth.Checked = False
                     End If
 
-                    If clsField.IsReplace = True Then
+                    If objField.IsReplace = True Then
                         chkReplace.Checked = True
-                        txtOldChar.Text = clsField.OldChar.ToString
-                        txtNewChar.Text = clsField.NewChar.ToString
+                        txtOldChar.Text = objField.OldChar.ToString
+                        txtNewChar.Text = objField.NewChar.ToString
                     Else
                         chkReplace.Checked = False
                         txtOldChar.Text = ""
                         txtNewChar.Text = ""
                     End If
 
-                    If clsField.IsSplit = True Then
+                    If objField.IsSplit = True Then
                         chkSplit.Checked = True
-                        txtSplitChar.Text = clsField.SplitDelimeter.ToString
-                        txtFormatsBetweenSplits.Text = clsField.FormatsBetweenSplits
+                        txtSplitChar.Text = objField.SplitDelimeter.ToString
+                        txtFormatsBetweenSplits.Text = objField.FormatsBetweenSplits
                     Else
                         chkSplit.Checked = False
                         txtSplitChar.Text = ""

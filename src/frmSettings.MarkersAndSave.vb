@@ -251,7 +251,7 @@ Partial Public Class frmSettings
     ''' </summary>
     Private Sub btnRemoveSpace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveSpace.Click
         Dim intDeIndex As Integer = 0
-        Dim intCRLFindex As Integer = 0
+        Dim intSpaceIndex As Integer = 0
         Dim arrFinalDe As New ArrayList(2)
         Dim strPrev As String = ""
         Dim strAfter As String = ""
@@ -263,14 +263,14 @@ Partial Public Class frmSettings
                     strPrev = g_strFinalFormat.Substring(0, intDeIndex)
                     strAfter = g_strFinalFormat.Substring(intDeIndex + 27)
                     If radPrefixFinal.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strPrev.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strPrev = strPrev.Remove(intSpaceIndex, 4)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strAfter.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strAfter = strAfter.Remove(intSpaceIndex, 4)
                         End If
                     End If
                     strPrevText = g_strFinalFormat
@@ -290,14 +290,14 @@ Partial Public Class frmSettings
                     strAfter = g_strChequeNoFormat.Substring(intDeIndex + 8)
 
                     If radPrefixChqNo.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strPrev.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strPrev = strPrev.Remove(intSpaceIndex, 4)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strAfter.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strAfter = strAfter.Remove(intSpaceIndex, 4)
                         End If
                     End If
                     strPrevText = g_strChequeNoFormat
@@ -318,14 +318,14 @@ Partial Public Class frmSettings
                     strAfter = g_strBSBFormat.Substring(intDeIndex + 5)
 
                     If radPrefixBSB.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strPrev.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strPrev = strPrev.Remove(intSpaceIndex, 4)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strAfter.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strAfter = strAfter.Remove(intSpaceIndex, 4)
                         End If
                     End If
                     strPrevText = g_strBSBFormat
@@ -345,14 +345,14 @@ Partial Public Class frmSettings
                     strAfter = g_strAccNoFormat.Substring(intDeIndex + 7)
 
                     If radPrefixAccNo.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strPrev.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strPrev = strPrev.Remove(intSpaceIndex, 4)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<32>")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, 4)
+                        intSpaceIndex = strAfter.IndexOf("<32>")
+                        If intSpaceIndex > -1 Then
+                            strAfter = strAfter.Remove(intSpaceIndex, 4)
                         End If
                     End If
                     strPrevText = g_strAccNoFormat
@@ -432,7 +432,7 @@ Partial Public Class frmSettings
 
     Private Sub btnRemoveDelimeter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveDelimeter.Click
         Dim intDeIndex As Integer = 0
-        Dim intCRLFindex As Integer = 0
+        Dim intDelimeterIndex As Integer = 0
         Dim arrFinalDe As New ArrayList(2)
         Dim strPrev As String = ""
         Dim strAfter As String = ""
@@ -455,14 +455,14 @@ Partial Public Class frmSettings
                     If radPrefixChqNo.Checked Then
                         ' The removed length is the trimmed box text plus 2 for the brackets. For
                         ' example, "," removes the 3 characters "<,>".
-                        intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strPrev = strPrev.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strAfter = strAfter.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strChequeNoFormat
@@ -483,14 +483,14 @@ Partial Public Class frmSettings
                     strAfter = g_strBSBFormat.Substring(intDeIndex + 5)
 
                     If radPrefixBSB.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strPrev = strPrev.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strAfter = strAfter.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strBSBFormat
@@ -510,14 +510,14 @@ Partial Public Class frmSettings
                     strAfter = g_strAccNoFormat.Substring(intDeIndex + 7)
 
                     If radPrefixAccNo.Checked Then
-                        intCRLFindex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strPrev = strPrev.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strPrev = strPrev.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     Else
-                        intCRLFindex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
-                        If intCRLFindex > -1 Then
-                            strAfter = strAfter.Remove(intCRLFindex, txtDelimeter.Text.Trim.Length + 2)
+                        intDelimeterIndex = strAfter.IndexOf("<" & txtDelimeter.Text.Trim & ">")
+                        If intDelimeterIndex > -1 Then
+                            strAfter = strAfter.Remove(intDelimeterIndex, txtDelimeter.Text.Trim.Length + 2)
                         End If
                     End If
                     strPrevText = g_strAccNoFormat
