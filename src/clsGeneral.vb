@@ -9,9 +9,9 @@ Public Class clsGeneral
     ''' are swallowed, so the caller cannot tell whether it was written.
     ''' </summary>
     Public Shared Sub CreateDesktopShortcut()
-        Dim accountFile As String
-        Dim fsAccount As FileStream = Nothing
-        Dim swAccount As StreamWriter = Nothing
+        Dim shortcutFile As String
+        Dim fsShortcut As FileStream = Nothing
+        Dim swShortcut As StreamWriter = Nothing
         ' Any old .lnk or .appref-ms shortcut is removed first, because the FileStream below uses
         ' FileMode.CreateNew and throws if the file is still there.
         Dim fileExists As Boolean = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\Telsalio ImageSafe Interface.lnk")
@@ -25,21 +25,21 @@ Public Class clsGeneral
 
 
         Try
-            accountFile = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\Telsalio ImageSafe Interface.appref-ms"
+            shortcutFile = Environment.GetFolderPath(Environment.SpecialFolder.Desktop) + "\Telsalio ImageSafe Interface.appref-ms"
             'create file
-            fsAccount = New FileStream(accountFile, FileMode.CreateNew, FileAccess.ReadWrite)
+            fsShortcut = New FileStream(shortcutFile, FileMode.CreateNew, FileAccess.ReadWrite)
             ' Encoding.Unicode writes UTF-16 little-endian with a byte-order mark.
-            swAccount = New StreamWriter(fsAccount, System.Text.Encoding.Unicode)
+            swShortcut = New StreamWriter(fsShortcut, System.Text.Encoding.Unicode)
 
-            swAccount.WriteLine("http://deploy.example/ImageSafe/NET35/Ver001/ImageSafeInterface.application#ImageSafeInterface.application, Culture=neutral, PublicKeyToken=b03243c6897eafe8, processorArchitecture=x86")
-            swAccount.Close()
-            fsAccount.Close()
+            swShortcut.WriteLine("http://deploy.example/ImageSafe/NET35/Ver001/ImageSafeInterface.application#ImageSafeInterface.application, Culture=neutral, PublicKeyToken=b03243c6897eafe8, processorArchitecture=x86")
+            swShortcut.Close()
+            fsShortcut.Close()
         Catch e As Exception
-            If fsAccount IsNot Nothing Then
-                fsAccount.Close()
+            If fsShortcut IsNot Nothing Then
+                fsShortcut.Close()
             End If
-            If swAccount IsNot Nothing Then
-                swAccount.Close()
+            If swShortcut IsNot Nothing Then
+                swShortcut.Close()
             End If
         End Try
     End Sub
@@ -50,9 +50,9 @@ Public Class clsGeneral
     ''' starts at logon.
     ''' </summary>
     Public Shared Sub CreateStartUpShortcut()
-        Dim accountFile As String
-        Dim fsAccount As FileStream = Nothing
-        Dim swAccount As StreamWriter = Nothing
+        Dim shortcutFile As String
+        Dim fsShortcut As FileStream = Nothing
+        Dim swShortcut As StreamWriter = Nothing
         Dim fileExists As Boolean = File.Exists(Environment.GetFolderPath(Environment.SpecialFolder.Startup) + "\Telsalio ImageSafe Interface.lnk")
         If fileExists = True Then
             File.Delete(Environment.GetFolderPath(Environment.SpecialFolder.Startup) + "\Telsalio ImageSafe Interface.lnk")
@@ -64,20 +64,20 @@ Public Class clsGeneral
 
 
         Try
-            accountFile = Environment.GetFolderPath(Environment.SpecialFolder.Startup) + "\Telsalio ImageSafe Interface.appref-ms"
+            shortcutFile = Environment.GetFolderPath(Environment.SpecialFolder.Startup) + "\Telsalio ImageSafe Interface.appref-ms"
             'create file
-            fsAccount = New FileStream(accountFile, FileMode.CreateNew, FileAccess.ReadWrite)
-            swAccount = New StreamWriter(fsAccount, System.Text.Encoding.Unicode)
+            fsShortcut = New FileStream(shortcutFile, FileMode.CreateNew, FileAccess.ReadWrite)
+            swShortcut = New StreamWriter(fsShortcut, System.Text.Encoding.Unicode)
 
-            swAccount.WriteLine("http://deploy.example/ImageSafe/NET35/Ver001/ImageSafeInterface.application#ImageSafeInterface.application, Culture=neutral, PublicKeyToken=b03243c6897eafe8, processorArchitecture=x86")
-            swAccount.Close()
-            fsAccount.Close()
+            swShortcut.WriteLine("http://deploy.example/ImageSafe/NET35/Ver001/ImageSafeInterface.application#ImageSafeInterface.application, Culture=neutral, PublicKeyToken=b03243c6897eafe8, processorArchitecture=x86")
+            swShortcut.Close()
+            fsShortcut.Close()
         Catch e As Exception
-            If fsAccount IsNot Nothing Then
-                fsAccount.Close()
+            If fsShortcut IsNot Nothing Then
+                fsShortcut.Close()
             End If
-            If swAccount IsNot Nothing Then
-                swAccount.Close()
+            If swShortcut IsNot Nothing Then
+                swShortcut.Close()
             End If
         End Try
     End Sub
@@ -228,19 +228,19 @@ Public Class clsGeneral
     ''' predefined folder. An empty file leaves the path unchanged. Errors are logged, not thrown.
     ''' </summary>
     Public Shared Sub GetMSRFormatFilePathInUse()
-        Dim sw As StreamReader = Nothing
+        Dim sr As StreamReader = Nothing
 
         Try
-            sw = New StreamReader(clsGlobal.g_strMSRFormatFilePathInUse)
+            sr = New StreamReader(clsGlobal.g_strMSRFormatFilePathInUse)
 
-            While sw.Peek <> -1
-                clsGlobal.g_strMSRFormatFilePath = clsGlobal.g_strPredefinedMSRFormatPath + "\" + sw.ReadLine()
+            While sr.Peek <> -1
+                clsGlobal.g_strMSRFormatFilePath = clsGlobal.g_strPredefinedMSRFormatPath + "\" + sr.ReadLine()
             End While
-            sw.Close()
+            sr.Close()
         Catch ex As Exception
-            If (Not sw Is Nothing) Then
-                sw.Close()
-                sw.Dispose()
+            If (Not sr Is Nothing) Then
+                sr.Close()
+                sr.Dispose()
             End If
             WriteToLogFile("GetMSRFormatFileInUse", ex.Message)
         End Try
@@ -251,19 +251,19 @@ Public Class clsGeneral
     ''' the predefined folder. An empty file leaves the path unchanged.
     ''' </summary>
     Public Shared Sub GetFormatFilePathInUse()
-        Dim sw As StreamReader = Nothing
+        Dim sr As StreamReader = Nothing
 
         Try
-            sw = New StreamReader(clsGlobal.g_strFormatFilePathInUse)
+            sr = New StreamReader(clsGlobal.g_strFormatFilePathInUse)
 
-            While sw.Peek <> -1
-                clsGlobal.g_strFormatFilePath = clsGlobal.g_strPredefinedFormatPath + "\" + sw.ReadLine()
+            While sr.Peek <> -1
+                clsGlobal.g_strFormatFilePath = clsGlobal.g_strPredefinedFormatPath + "\" + sr.ReadLine()
             End While
-            sw.Close()
+            sr.Close()
         Catch ex As Exception
-            If (Not sw Is Nothing) Then
-                sw.Close()
-                sw.Dispose()
+            If (Not sr Is Nothing) Then
+                sr.Close()
+                sr.Dispose()
             End If
             WriteToLogFile("GetFormatFileInUse", ex.Message)
         End Try
@@ -274,19 +274,19 @@ Public Class clsGeneral
     ''' settings.
     ''' </summary>
     Public Shared Sub LoadImageFileSetting()
-        Dim sw As StreamReader = Nothing
+        Dim sr As StreamReader = Nothing
 
         Try
-            sw = New StreamReader(clsGlobal.g_strImageSettingFilePath)
+            sr = New StreamReader(clsGlobal.g_strImageSettingFilePath)
 
-            While sw.Peek <> -1
-                ProcessImageFileName(sw.ReadLine())
+            While sr.Peek <> -1
+                ProcessImageFileName(sr.ReadLine())
             End While
-            sw.Close()
+            sr.Close()
         Catch ex As Exception
-            If (Not sw Is Nothing) Then
-                sw.Close()
-                sw.Dispose()
+            If (Not sr Is Nothing) Then
+                sr.Close()
+                sr.Dispose()
             End If
             WriteToLogFile("LoadImageFileSetting", ex.Message)
         End Try
@@ -294,23 +294,23 @@ Public Class clsGeneral
 
 
     Public Shared Sub LoadFormat(ByVal strFormatFilePath As String)
-        Dim sw As StreamReader = Nothing
+        Dim sr As StreamReader = Nothing
         Dim idx As Integer = 0
         Dim strListOfFields As String()
         strListOfFields = Nothing
         Dim fld As clsField
 
         Try
-            sw = New StreamReader(strFormatFilePath)
+            sr = New StreamReader(strFormatFilePath)
             ' The list is cleared only after the file has opened. If the file cannot be opened,
             ' the fields from the previous load stay in place. If it opens, any stale field is
             ' gone even when no line is valid.
             clsGlobal.g_strFieldsFormatArr.Clear()
 
-            While sw.Peek <> -1
+            While sr.Peek <> -1
                 If idx = 0 Then
 
-                    ImageSafeInterface.clsGlobal.g_strFinalFormat = sw.ReadLine()
+                    ImageSafeInterface.clsGlobal.g_strFinalFormat = sr.ReadLine()
 
                     If ImageSafeInterface.clsGlobal.g_strFinalFormat.ToLower().Contains("everything") Then
                         Exit While
@@ -319,7 +319,7 @@ Public Class clsGeneral
 
                 Else
                     ' There is no quoting, so a field value cannot itself contain a comma.
-                    strListOfFields = sw.ReadLine().Split(",")
+                    strListOfFields = sr.ReadLine().Split(",")
 
                     If Not strListOfFields Is Nothing Then
                         If strListOfFields.Length = 16 Then
@@ -340,40 +340,40 @@ Public Class clsGeneral
 
                 idx = idx + 1
             End While
-            sw.Close()
+            sr.Close()
         Catch ex As Exception
-            If (Not sw Is Nothing) Then
-                sw.Close()
-                sw.Dispose()
+            If (Not sr Is Nothing) Then
+                sr.Close()
+                sr.Dispose()
             End If
             WriteToLogFile("LoadFormat", ex.Message)
         End Try
     End Sub
 
     Public Shared Sub LoadMSRFormat(ByVal strMSRFormatFilePath As String)
-        Dim sw As StreamReader = Nothing
+        Dim sr As StreamReader = Nothing
         Dim idx As Integer = 0
         Dim strTmpSettings As String()
         strTmpSettings = Nothing
 
         Try
-            sw = New StreamReader(strMSRFormatFilePath)
+            sr = New StreamReader(strMSRFormatFilePath)
             ' A new clsMSR is created before reading, so any flag not reached in the file keeps
             ' the constructor default.
             clsGlobal.g_objMSR = New clsMSR()
 
-            While sw.Peek <> -1
+            While sr.Peek <> -1
                 If idx = 0 Then
-                    strTmpSettings = sw.ReadLine().Split(",")
+                    strTmpSettings = sr.ReadLine().Split(",")
                 ElseIf idx = 1 Then
-                    strTmpSettings = sw.ReadLine().Split(",")
+                    strTmpSettings = sr.ReadLine().Split(",")
                     clsGlobal.g_objMSR.IsTrack1 = ConvertToBool(strTmpSettings(0))
                     clsGlobal.g_objMSR.IsTrack2 = ConvertToBool(strTmpSettings(1))
                     clsGlobal.g_objMSR.IsTrack3 = ConvertToBool(strTmpSettings(2))
                 ElseIf idx = 2 Then
-                    strTmpSettings = sw.ReadLine().Split(",")
+                    strTmpSettings = sr.ReadLine().Split(",")
                 ElseIf idx = 3 Then
-                    strTmpSettings = sw.ReadLine().Split(",")
+                    strTmpSettings = sr.ReadLine().Split(",")
                     clsGlobal.g_objMSR.IsReadCardNumOnly = ConvertToBool(strTmpSettings(0))
                     clsGlobal.g_objMSR.IsAddCR = ConvertToBool(strTmpSettings(1))
                     clsGlobal.g_objMSR.IsRemoveBIN = ConvertToBool(strTmpSettings(2))
@@ -385,11 +385,11 @@ Public Class clsGeneral
                 End If
                 idx = idx + 1
             End While
-            sw.Close()
+            sr.Close()
         Catch ex As Exception
-            If (Not sw Is Nothing) Then
-                sw.Close()
-                sw.Dispose()
+            If (Not sr Is Nothing) Then
+                sr.Close()
+                sr.Dispose()
             End If
             WriteToLogFile("LoadFormat", ex.Message)
         End Try
@@ -413,11 +413,11 @@ Public Class clsGeneral
     ''' text "True". For example, "C:\Img|chq|True|False" gives the display name "chq_[Date
     ''' (ddmmyy)]".
     ''' </summary>
-    Public Shared Sub ProcessImageFileName(ByVal strArr As String)
+    Public Shared Sub ProcessImageFileName(ByVal strLine As String)
         Dim strSplit As String() = Nothing
 
         Try
-            strSplit = strArr.Split("|")
+            strSplit = strLine.Split("|")
 
             If Not strSplit Is Nothing Then
                 If strSplit.Length = 4 Then

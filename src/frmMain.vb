@@ -28,7 +28,7 @@ Friend Class frmMain
     Private m_frmSettings As Form
     Private m_frmAbout As Form
 
-    Private w As ManagementEventWatcher
+    Private m_objUSBWatcher As ManagementEventWatcher
 
     Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' This keeps Timer1_Tick idle until setup completes and the window is minimized.
@@ -1799,14 +1799,14 @@ Friend Class frmMain
             query.WithinInterval = New System.TimeSpan(0, 0, 1)
             query.Condition = "TargetInstance ISA 'Win32_USBControllerdevice'"
 
-            w = New ManagementEventWatcher(scope, query)
-            AddHandler w.EventArrived, AddressOf Me.USBEvent
-            w.Start()
+            m_objUSBWatcher = New ManagementEventWatcher(scope, query)
+            AddHandler m_objUSBWatcher.EventArrived, AddressOf Me.USBEvent
+            m_objUSBWatcher.Start()
         Catch ex As Exception
             ' If setup fails, the message is shown and the program runs without hot-plug handling.
             MessageBox.Show(ex.Message)
-            If w IsNot Nothing Then
-                w.Stop()
+            If m_objUSBWatcher IsNot Nothing Then
+                m_objUSBWatcher.Stop()
 
             End If
 
@@ -1814,8 +1814,8 @@ Friend Class frmMain
     End Sub
 
     Public Sub StopHandler()
-        If w IsNot Nothing Then
-            w.Stop()
+        If m_objUSBWatcher IsNot Nothing Then
+            m_objUSBWatcher.Stop()
 
         End If
     End Sub
