@@ -103,14 +103,8 @@ Public Class clsGeneral
     ''' Nothing in clsGlobal.
     ''' </summary>
     Public Shared Sub GetDeviceTimeouts()
-        Dim strCheckReadingTimeout As String
-        Dim strMSRReadingTimeout As String
-
-        strCheckReadingTimeout = ConfigurationManager.AppSettings("CheckReadingTimeout")
-        strMSRReadingTimeout = ConfigurationManager.AppSettings("MSRReadingTimeout")
-
-        clsGlobal.g_strCheckReadingTimeout = strCheckReadingTimeout
-        clsGlobal.g_strMSRReadingTimeout = strMSRReadingTimeout
+        clsGlobal.g_strCheckReadingTimeout = ConfigurationManager.AppSettings("CheckReadingTimeout")
+        clsGlobal.g_strMSRReadingTimeout = ConfigurationManager.AppSettings("MSRReadingTimeout")
     End Sub
 
     ''' <summary>
@@ -125,7 +119,7 @@ Public Class clsGeneral
         Dim swLogErrorNew As StreamWriter = Nothing
 
         Try
-            fileName = Application.StartupPath + "\Log_" + Format(Today(), "dd-MM-yy").ToString + ".txt"
+            fileName = Application.StartupPath + "\Log_" + Format(Today(), "dd-MM-yy") + ".txt"
             ' Opening with OpenOrCreate and closing at once makes sure today's file exists before
             ' the append.
             fsLogError = New FileStream(fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite)

@@ -185,15 +185,7 @@ Friend Class frmMain
 
     ' Excella
     Private Sub OpenDevice()
-        Dim ReadScannerCheck As String
-        Dim InfoString As String
         Dim ExcellaRV As Integer
-
-        Dim InfoLen As Integer = 2 ^ 12
-        ReadScannerCheck = New String(CChar(vbNullChar), InfoLen)
-
-        InfoLen = 2 ^ 10
-        InfoString = New String(CChar(vbNullChar), InfoLen)
 
         ' The name stays empty until a device has been enumerated.
         If ExcellaDeviceName Is Nothing Then
@@ -318,8 +310,6 @@ Friend Class frmMain
     ''' the m_ fields set by GetProcessedMSRScanData.
     ''' </summary>
     Private Sub SendScannedMSRDataToKeyboard(ByVal strTrack1 As String, ByVal strTrack2 As String, ByVal strTrack3 As String)
-
-        Dim intTextSeparator As Integer = 50
 
         If clsGlobal.g_objMSR.IsReadCardNumOnly Then
             ' After the expiry date, fixed demo text is typed instead of the card number. The STX,
@@ -810,11 +800,8 @@ Friend Class frmMain
         Dim strTrack2 As String = ""
         Dim strTrack3 As String = ""
 
-        Dim dtStartTime As Date
-
         Try
 
-            dtStartTime = Now
             'MICR Device
 
             'Buffer for the returned values
@@ -960,9 +947,6 @@ Friend Class frmMain
                 ExcellaRV = ExcellaFunctions.MTMICRGetValue(InfoString, "CommandStatus", "ReturnCode", ReturnString, ReturnLen)
 
                 If Val(ReturnString) = 0 Then
-
-                    Dim ImageArray() As String = Nothing
-                    Dim ImageCount As Integer = 0
 
                     ReturnString = New String(CChar(vbNullChar), ReturnLen)
 

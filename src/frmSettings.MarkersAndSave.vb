@@ -64,7 +64,6 @@ Partial Public Class frmSettings
     Private Sub btnRemoveCRLF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveCRLF.Click
         Dim intDeIndex As Integer = 0
         Dim intCRLFindex As Integer = 0
-        Dim arrFinalDe As New ArrayList(2)
         Dim strPrev As String = ""
         Dim strAfter As String = ""
         Dim strPrevText As String = ""
@@ -252,7 +251,6 @@ Partial Public Class frmSettings
     Private Sub btnRemoveSpace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveSpace.Click
         Dim intDeIndex As Integer = 0
         Dim intSpaceIndex As Integer = 0
-        Dim arrFinalDe As New ArrayList(2)
         Dim strPrev As String = ""
         Dim strAfter As String = ""
         Dim strPrevText As String = ""
@@ -433,7 +431,6 @@ Partial Public Class frmSettings
     Private Sub btnRemoveDelimeter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveDelimeter.Click
         Dim intDeIndex As Integer = 0
         Dim intDelimeterIndex As Integer = 0
-        Dim arrFinalDe As New ArrayList(2)
         Dim strPrev As String = ""
         Dim strAfter As String = ""
         Dim strPrevText As String = ""
