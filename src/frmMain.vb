@@ -148,7 +148,7 @@ Friend Class frmMain
         ' Messages logged while status is disabled are dropped, not kept for later.
         If m_blnEnableStatus = True Then
 
-            txtStatus.Text = txtStatus.Text & InfoToLog & Chr(13) + Chr(10)
+            txtStatus.Text = txtStatus.Text & InfoToLog & vbCrLf
 
         End If
 

@@ -258,14 +258,13 @@ Partial Public Class frmSettings
                         chkFill.Checked = True
                         txtFillLength.Text = objField.FillLength.ToString
                         txtFillChar.Text = objField.FillChar.ToString
-                        ' Fill direction codes are 0 for left, 1 for right and 2 for both. Any
-                        ' other value leaves no direction selected, which the fill check then
-                        ' rejects.
-                        If objField.FillDirection = 0 Then
+                        ' A value outside fillDirection leaves no direction selected, which the
+                        ' fill check then rejects.
+                        If objField.FillDirection = fillDirection.left Then
                             radFillLeft.Checked = True
-                        ElseIf objField.FillDirection = 1 Then
+                        ElseIf objField.FillDirection = fillDirection.right Then
                             radFillRight.Checked = True
-                        ElseIf objField.FillDirection = 2 Then
+                        ElseIf objField.FillDirection = fillDirection.both Then
                             radFillBoth.Checked = True
                         Else
                             radFillLeft.Checked = False
