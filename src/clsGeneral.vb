@@ -299,7 +299,7 @@ Public Class clsGeneral
             ' The list is cleared only after the file has opened. If the file cannot be opened,
             ' the fields from the previous load stay in place. If it opens, any stale field is
             ' gone even when no line is valid.
-            clsGlobal.g_strFieldsFormatArr.Clear()
+            clsGlobal.g_arrFieldFormats.Clear()
 
             While sr.Peek <> -1
                 If idx = 0 Then
@@ -324,7 +324,7 @@ Public Class clsGeneral
                             fld = New clsField(strListOfFields(0), strListOfFields(1), strListOfFields(2), strListOfFields(3), strListOfFields(4), strListOfFields(5), strListOfFields(6), strListOfFields(7), strListOfFields(8), strListOfFields(9), strListOfFields(10), strListOfFields(11), strListOfFields(12), strListOfFields(13), strListOfFields(14), strListOfFields(15), False)
 
 
-                            clsGlobal.g_strFieldsFormatArr.Add(fld)
+                            clsGlobal.g_arrFieldFormats.Add(fld)
 
                         End If
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' This is process-wide shared state with no synchronisation. g_strFieldsFormatArr must be assigned
+''' This is process-wide shared state with no synchronisation. g_arrFieldFormats must be assigned
 ''' before LoadFormat runs, because LoadFormat calls Clear on it.
 ''' </summary>
 Public Class clsGlobal
@@ -21,7 +21,7 @@ Public Class clsGlobal
     Public Shared g_strChequeNoFormat As String
     Public Shared g_strBSBFormat As String
     Public Shared g_strAccNoFormat As String
-    Public Shared g_strFieldsFormatArr As ArrayList
+    Public Shared g_arrFieldFormats As ArrayList
 
     Public Shared g_strCheckReadingTimeout As String
     Public Shared g_objMSR As clsMSR

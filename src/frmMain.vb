@@ -479,7 +479,7 @@ Friend Class frmMain
         Try
             ' When there are no field configs, only "everything" and numeric character-code tokens
             ' are understood. Any other token fails CInt, gets logged, and ends the output.
-            If clsGlobal.g_strFieldsFormatArr.Count = 0 Then
+            If clsGlobal.g_arrFieldFormats.Count = 0 Then
 
                 If clsGlobal.g_strFinalFormat.Length > 0 Then
 
@@ -552,7 +552,7 @@ Friend Class frmMain
                                             ' Every field config is scanned. A field is typed once
                                             ' per config entry with the matching name, and not at
                                             ' all if no entry matches.
-                                            For Each item As Object In clsGlobal.g_strFieldsFormatArr
+                                            For Each item As Object In clsGlobal.g_arrFieldFormats
 
                                                 objItem = CType(item, clsField)
 
@@ -630,7 +630,7 @@ Friend Class frmMain
 
                                         ElseIf arrFormatSplits(intSplitsLoop).ToLower.Equals("bsb") Then
 
-                                            For Each item As Object In clsGlobal.g_strFieldsFormatArr
+                                            For Each item As Object In clsGlobal.g_arrFieldFormats
 
                                                 objItem = CType(item, clsField)
 
@@ -692,7 +692,7 @@ Friend Class frmMain
 
                                         ElseIf arrFormatSplits(intSplitsLoop).ToLower.Equals("accno") Then
 
-                                            For Each item As Object In clsGlobal.g_strFieldsFormatArr
+                                            For Each item As Object In clsGlobal.g_arrFieldFormats
 
                                                 objItem = CType(item, clsField)
 
@@ -1196,7 +1196,7 @@ Friend Class frmMain
 
             ' Each config entry whose name matches is applied in turn. Two "<cheqno>" entries
             ' would transform the cheque number twice.
-            For Each item As Object In clsGlobal.g_strFieldsFormatArr
+            For Each item As Object In clsGlobal.g_arrFieldFormats
 
                 objItem = CType(item, clsField)
 

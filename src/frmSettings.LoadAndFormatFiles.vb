@@ -191,7 +191,7 @@ Partial Public Class frmSettings
             ' per field.
             oSW.WriteLine(g_strFinalFormat)
 
-            For Each objField In g_strFieldsFormatArr
+            For Each objField In g_arrFieldFormats
                 ' This field order is the layout of each field line in the format file, and it has
                 ' sixteen comma-separated values. Booleans are written as True or False and
                 ' FormatsBetweenSplits goes last.
@@ -223,8 +223,8 @@ Partial Public Class frmSettings
         Dim objField As clsField
         ' False is returned only when there are no fields. If no field matches the name, the
         ' result is True and the controls keep their previous values.
-        If g_strFieldsFormatArr.Count > 0 Then
-            For Each objField In g_strFieldsFormatArr
+        If g_arrFieldFormats.Count > 0 Then
+            For Each objField In g_arrFieldFormats
                 If objField.Name = strFormatName Then
                     ' 999 stands for no maximum length and shows as a blank box, which is why the
                     ' max length check accepts a blank entry.

@@ -568,7 +568,7 @@ Partial Public Class frmSettings
         Dim blnSaveFilePath As Boolean
 
         'NOTE****** allows override format always
-        If g_strFieldsFormatArr.Count = 0 Then
+        If g_arrFieldFormats.Count = 0 Then
             ' VB's And does not short-circuit, so all three saves run even after one returns
             ' False, and the result is True only if every one succeeded. When no field formats are
             ' stored, validation and SaveFormatToArrList are skipped.

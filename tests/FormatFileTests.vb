@@ -12,8 +12,8 @@ Public Class FormatFileTests
         clsGeneral.GetIndividualFormats()
 
         Assert.That(g_strFinalFormat, [Is].EqualTo("<CHEQNO><9> <BSB><9> <ACCNO><13,10>"))
-        Assert.That(g_strFieldsFormatArr.Count, [Is].EqualTo(3))
-        Dim fld As clsField = g_strFieldsFormatArr(0)
+        Assert.That(g_arrFieldFormats.Count, [Is].EqualTo(3))
+        Dim fld As clsField = g_arrFieldFormats(0)
         Assert.That(fld.Name, [Is].EqualTo("<CHEQNO>"))
         Assert.That(fld.MaxLength, [Is].EqualTo(999))
         Assert.That(fld.IsRemoveChars, [Is].True)
@@ -30,7 +30,7 @@ Public Class FormatFileTests
         clsGeneral.GetIndividualFormats()
 
         Assert.That(g_strFinalFormat, [Is].EqualTo("<Everything in the MICR line>"))
-        Assert.That(g_strFieldsFormatArr.Count, [Is].EqualTo(0))
+        Assert.That(g_arrFieldFormats.Count, [Is].EqualTo(0))
         Assert.That(g_strChequeNoFormat & g_strBSBFormat & g_strAccNoFormat, [Is].Empty)
     End Sub
 

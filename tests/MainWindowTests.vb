@@ -18,7 +18,7 @@ Public Class MainWindowTests
         Assert.That(frm.Text, [Is].EqualTo("Magtek ImageSafe Interface - DEMO"))
         Assert.That(g_strFormatFilePath, [Is].EqualTo(g_strPredefinedFormatPath & "\Format.imagesafe"))
         Assert.That(g_strFinalFormat, [Is].EqualTo("<CHEQNO><9> <BSB><9> <ACCNO><13,10>"))
-        Assert.That(g_strFieldsFormatArr.Count, [Is].EqualTo(3))
+        Assert.That(g_arrFieldFormats.Count, [Is].EqualTo(3))
         Assert.That(g_strAccNoFormat, [Is].EqualTo("<ACCNO><13,10>"))
         Assert.That(g_strImageFileNameForDisplay, [Is].EqualTo("Cheque_[Date (ddmmyy)]"))
         Assert.That(g_objMSR.IsRemoveBIN And Not g_objMSR.IsMsgSingle)

@@ -95,10 +95,10 @@ Public Class ScannerTests
     <Test>
     Public Sub FieldRules_MaxLengthRemovesFillAndReplace()
         Dim frm As frmMain = OpenedScanner()
-        g_strFieldsFormatArr.Clear()
-        g_strFieldsFormatArr.Add(New clsField("<CHEQNO>", 7, True, 2, 48, fillDirection.left, True, False, True, False, True, 49, 57, False, 45, "<9>", False))
-        g_strFieldsFormatArr.Add(New clsField("<BSB>", 999, True, 1, 42, fillDirection.right, False, True, False, True, False, 32, 32, False, 45, "<9>", False))
-        g_strFieldsFormatArr.Add(New clsField("<ACCNO>", 999, True, 1, 35, fillDirection.both, False, False, False, True, False, 32, 32, False, 45, "<9>", False))
+        g_arrFieldFormats.Clear()
+        g_arrFieldFormats.Add(New clsField("<CHEQNO>", 7, True, 2, 48, fillDirection.left, True, False, True, False, True, 49, 57, False, 45, "<9>", False))
+        g_arrFieldFormats.Add(New clsField("<BSB>", 999, True, 1, 42, fillDirection.right, False, True, False, True, False, 32, 32, False, 45, "<9>", False))
+        g_arrFieldFormats.Add(New clsField("<ACCNO>", 999, True, 1, 35, fillDirection.both, False, False, False, True, False, 32, 32, False, 45, "<9>", False))
         CallPrivate(frm, "GetProcessedCheckScanData", "00-1234u 062 000t 12345678u" & New String(Chr(0), 5))
 
         Assert.That(PrivateField(frm, "m_strCheqNo"), [Is].EqualTo("009234"))
@@ -109,8 +109,8 @@ Public Class ScannerTests
     <Test>
     Public Sub SplitField_TypesThePartsWithTheCodesBetween()
         Dim frm As frmMain = OpenedScanner()
-        g_strFieldsFormatArr.Clear()
-        g_strFieldsFormatArr.Add(New clsField("<ACCNO>", 999, False, 0, 32, 0, False, False, False, False, False, 32, 32, True, 45, "<9> <32>", False))
+        g_arrFieldFormats.Clear()
+        g_arrFieldFormats.Add(New clsField("<ACCNO>", 999, False, 0, 32, 0, False, False, False, False, False, 32, 32, True, 45, "<9> <32>", False))
         g_strFinalFormat = "<ACCNO><13>"
         Assert.That(TypedCheque(frm, "1u 2t 123-456"), [Is].EqualTo("ACCNOSplit1Demo" & vbTab & " ACCNOSplit2Demo" & vbCr))
         g_dtExpiredDate = Today.AddDays(1)

@@ -11,7 +11,7 @@ Namespace My
         ''' </summary>
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As ApplicationServices.StartupEventArgs) Handles Me.Startup
             g_strApplicationPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
-            g_strFieldsFormatArr = New ArrayList
+            g_arrFieldFormats = New ArrayList
 
             g_strPredefinedFormatPath = g_strApplicationPath & "\Formats"
             g_strFormatFilePathInUse = g_strPredefinedFormatPath & "\FormatInUse.imagesafe"
