@@ -427,7 +427,6 @@ Partial Public Class frmSettings
 
             'check formats between splits
             Dim strFormats() As String = Nothing
-            Dim strSpace As String = ""
 
             ' Tokens are split on single spaces, so "<45> <47>" passes. A double space or empty
             ' text gives an empty token, which fails the pattern check. TrimStart and TrimEnd

@@ -62,7 +62,7 @@ Partial Public Class frmSettings
     ''' Removes one CR LF marker from the chosen side of the selected placeholder.
     ''' </summary>
     Private Sub btnRemoveCRLF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveCRLF.Click
-        Dim intDeIndex As Integer = 0
+        Dim intPlaceholderIndex As Integer = 0
         Dim intCRLFindex As Integer = 0
         Dim strPrev As String = ""
         Dim strAfter As String = ""
@@ -71,10 +71,10 @@ Partial Public Class frmSettings
             If grpFinalPreSuf.Visible Then
                 ' 27 is the length of "Everything in the MICR line", so strAfter starts right
                 ' after the placeholder. If the placeholder is absent, nothing changes.
-                intDeIndex = g_strFinalFormat.IndexOf("Everything in the MICR line")
-                If intDeIndex > -1 Then
-                    strPrev = g_strFinalFormat.Substring(0, intDeIndex)
-                    strAfter = g_strFinalFormat.Substring(intDeIndex + 27)
+                intPlaceholderIndex = g_strFinalFormat.IndexOf("Everything in the MICR line")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strFinalFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strFinalFormat.Substring(intPlaceholderIndex + 27)
                     If radPrefixFinal.Checked Then
                         ' IndexOf finds the leftmost marker, which in the prefix is the one added
                         ' most recently. Only one marker is removed per click, and 7 is the length
@@ -106,10 +106,10 @@ Partial Public Class frmSettings
                 ' Splitting at the placeholder keeps the two sides apart, so a prefix removal
                 ' never touches the suffix and vice versa. 8 is the length of "<CHEQNO>"; the 5
                 ' and 7 below are the lengths of "<BSB>" and "<ACCNO>".
-                intDeIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strChequeNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strChequeNoFormat.Substring(intDeIndex + 8)
+                intPlaceholderIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strChequeNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strChequeNoFormat.Substring(intPlaceholderIndex + 8)
 
                     If radPrefixChqNo.Checked Then
                         intCRLFindex = strPrev.IndexOf("<13,10>")
@@ -136,10 +136,10 @@ Partial Public Class frmSettings
                 End If
 
             ElseIf chkBSBEdit.Checked Then
-                intDeIndex = g_strBSBFormat.IndexOf("<BSB>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strBSBFormat.Substring(0, intDeIndex)
-                    strAfter = g_strBSBFormat.Substring(intDeIndex + 5)
+                intPlaceholderIndex = g_strBSBFormat.IndexOf("<BSB>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strBSBFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strBSBFormat.Substring(intPlaceholderIndex + 5)
 
                     If radPrefixBSB.Checked Then
                         intCRLFindex = strPrev.IndexOf("<13,10>")
@@ -163,10 +163,10 @@ Partial Public Class frmSettings
 
                 End If
             ElseIf chkAccNoEdit.Checked Then
-                intDeIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strAccNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strAccNoFormat.Substring(intDeIndex + 7)
+                intPlaceholderIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strAccNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strAccNoFormat.Substring(intPlaceholderIndex + 7)
 
                     If radPrefixAccNo.Checked Then
                         intCRLFindex = strPrev.IndexOf("<13,10>")
@@ -249,17 +249,17 @@ Partial Public Class frmSettings
     ''' marker, not a literal space.
     ''' </summary>
     Private Sub btnRemoveSpace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveSpace.Click
-        Dim intDeIndex As Integer = 0
+        Dim intPlaceholderIndex As Integer = 0
         Dim intSpaceIndex As Integer = 0
         Dim strPrev As String = ""
         Dim strAfter As String = ""
         Dim strPrevText As String = ""
         Try
             If grpFinalPreSuf.Visible Then
-                intDeIndex = g_strFinalFormat.IndexOf("Everything in the MICR line")
-                If intDeIndex > -1 Then
-                    strPrev = g_strFinalFormat.Substring(0, intDeIndex)
-                    strAfter = g_strFinalFormat.Substring(intDeIndex + 27)
+                intPlaceholderIndex = g_strFinalFormat.IndexOf("Everything in the MICR line")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strFinalFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strFinalFormat.Substring(intPlaceholderIndex + 27)
                     If radPrefixFinal.Checked Then
                         intSpaceIndex = strPrev.IndexOf("<32>")
                         If intSpaceIndex > -1 Then
@@ -282,10 +282,10 @@ Partial Public Class frmSettings
                 Exit Sub
             End If
             If chkChequeNoEdit.Checked Then
-                intDeIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strChequeNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strChequeNoFormat.Substring(intDeIndex + 8)
+                intPlaceholderIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strChequeNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strChequeNoFormat.Substring(intPlaceholderIndex + 8)
 
                     If radPrefixChqNo.Checked Then
                         intSpaceIndex = strPrev.IndexOf("<32>")
@@ -310,10 +310,10 @@ Partial Public Class frmSettings
                 End If
 
             ElseIf chkBSBEdit.Checked Then
-                intDeIndex = g_strBSBFormat.IndexOf("<BSB>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strBSBFormat.Substring(0, intDeIndex)
-                    strAfter = g_strBSBFormat.Substring(intDeIndex + 5)
+                intPlaceholderIndex = g_strBSBFormat.IndexOf("<BSB>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strBSBFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strBSBFormat.Substring(intPlaceholderIndex + 5)
 
                     If radPrefixBSB.Checked Then
                         intSpaceIndex = strPrev.IndexOf("<32>")
@@ -337,10 +337,10 @@ Partial Public Class frmSettings
 
                 End If
             ElseIf chkAccNoEdit.Checked Then
-                intDeIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strAccNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strAccNoFormat.Substring(intDeIndex + 7)
+                intPlaceholderIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strAccNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strAccNoFormat.Substring(intPlaceholderIndex + 7)
 
                     If radPrefixAccNo.Checked Then
                         intSpaceIndex = strPrev.IndexOf("<32>")
@@ -429,7 +429,7 @@ Partial Public Class frmSettings
     End Sub
 
     Private Sub btnRemoveDelimeter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveDelimeter.Click
-        Dim intDeIndex As Integer = 0
+        Dim intPlaceholderIndex As Integer = 0
         Dim intDelimeterIndex As Integer = 0
         Dim strPrev As String = ""
         Dim strAfter As String = ""
@@ -444,10 +444,10 @@ Partial Public Class frmSettings
             End If
 
             If chkChequeNoEdit.Checked Then
-                intDeIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strChequeNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strChequeNoFormat.Substring(intDeIndex + 8)
+                intPlaceholderIndex = g_strChequeNoFormat.IndexOf("<CHEQNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strChequeNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strChequeNoFormat.Substring(intPlaceholderIndex + 8)
 
                     If radPrefixChqNo.Checked Then
                         ' The removed length is the trimmed box text plus 2 for the brackets. For
@@ -474,10 +474,10 @@ Partial Public Class frmSettings
                 End If
 
             ElseIf chkBSBEdit.Checked Then
-                intDeIndex = g_strBSBFormat.IndexOf("<BSB>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strBSBFormat.Substring(0, intDeIndex)
-                    strAfter = g_strBSBFormat.Substring(intDeIndex + 5)
+                intPlaceholderIndex = g_strBSBFormat.IndexOf("<BSB>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strBSBFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strBSBFormat.Substring(intPlaceholderIndex + 5)
 
                     If radPrefixBSB.Checked Then
                         intDelimeterIndex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
@@ -501,10 +501,10 @@ Partial Public Class frmSettings
 
                 End If
             ElseIf chkAccNoEdit.Checked Then
-                intDeIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
-                If intDeIndex > -1 Then
-                    strPrev = g_strAccNoFormat.Substring(0, intDeIndex)
-                    strAfter = g_strAccNoFormat.Substring(intDeIndex + 7)
+                intPlaceholderIndex = g_strAccNoFormat.IndexOf("<ACCNO>")
+                If intPlaceholderIndex > -1 Then
+                    strPrev = g_strAccNoFormat.Substring(0, intPlaceholderIndex)
+                    strAfter = g_strAccNoFormat.Substring(intPlaceholderIndex + 7)
 
                     If radPrefixAccNo.Checked Then
                         intDelimeterIndex = strPrev.IndexOf("<" & txtDelimeter.Text.Trim & ">")
@@ -547,10 +547,10 @@ Partial Public Class frmSettings
         ElseIf TabControl1.SelectedIndex = 1 Then
             SaveMSRSettings()
         Else
-            Dim strPromt As String = "Are you sure to change TimeOut Settings? If yes, Please Restart Application for new changes to take effect! "
+            Dim strPrompt As String = "Are you sure to change TimeOut Settings? If yes, Please Restart Application for new changes to take effect! "
             ' The timeouts are written only on Yes, exactly as typed. The prompt tells the user
             ' they take effect after a restart.
-            If MessageBox.Show(strPromt, "TimeOuts Update", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+            If MessageBox.Show(strPrompt, "TimeOuts Update", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 WriteSetting("CheckReadingTimeout", txtCheckTimeOut.Text)
                 WriteSetting("MSRReadingTimeout", txtMSRTimeOut.Text)
             End If
