@@ -91,7 +91,6 @@ Partial Public Class frmSettings
                             strAfter = strAfter.Remove(intCRLFindex, 7)
                         End If
                     End If
-                    strPrevText = g_strFinalFormat
                     g_strFinalFormat = ""
 
                     g_strFinalFormat = strPrev + "Everything in the MICR line" + strAfter
@@ -271,7 +270,6 @@ Partial Public Class frmSettings
                             strAfter = strAfter.Remove(intSpaceIndex, 4)
                         End If
                     End If
-                    strPrevText = g_strFinalFormat
                     g_strFinalFormat = ""
 
                     g_strFinalFormat = strPrev + "Everything in the MICR line" + strAfter
